@@ -11,7 +11,7 @@ Public Class frmAddinReg
     Private Const AddinName As String = "EXCEL DE 災害写真作成支援"
     Private Const OtherAddinName As String = "EXCEL DE 寸法描画"
 
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
 
     Private Sub btnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReg.Click
         Dim strAddinFile As String
@@ -300,8 +300,10 @@ Public Class frmAddinReg
         Try
             Dim proc As New System.Diagnostics.Process()
             ' Process.Start hands the address to the shell's default handler, and any failure is
-            ' silently ignored.
+            ' silently ignored. On Unix it goes to xdg-open itself, as Mono's shell execute returns
+            ' before running it.
             proc.StartInfo.FileName = hp
+            If Environment.OSVersion.Platform = PlatformID.Unix Then proc.StartInfo = New ProcessStartInfo("xdg-open", hp) With {.UseShellExecute = False}
             proc.Start()
 
         Catch
