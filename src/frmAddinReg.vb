@@ -25,7 +25,15 @@ Public Class frmAddinReg
         Me.Label1.Visible = True
         Me.Label1.Refresh()
 
-        xlApp = New ApplicationClass
+        Try
+            xlApp = New ApplicationClass
+        Catch exp As Exception
+            Me.Cursor = Cursors.Default
+            Me.Label1.Visible = False
+            MessageBox.Show(exp.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.Close()
+            Exit Sub
+        End Try
 
         Try
             ' Indexing AddIns by a name that is not in the list throws, and the empty Catch below
@@ -169,16 +177,15 @@ Public Class frmAddinReg
             System.Windows.Forms.Application.DoEvents()
         End If
 
-        Dim xlApp As ApplicationClass
+        Dim xlApp As ApplicationClass = Nothing
         Dim xlBooks As Workbooks = Nothing
 
         Me.Cursor = Cursors.WaitCursor
         Me.Label1.Visible = True
         Me.Label1.Refresh()
 
-        xlApp = New ApplicationClass
-
         Try
+            xlApp = New ApplicationClass
             xlBooks = xlApp.Workbooks
             xlBooks.Add(System.Reflection.Missing.Value)
 
